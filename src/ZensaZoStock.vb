@@ -196,6 +196,7 @@ Public Class ZensaZoStock
             ' throwing.
             Dim r As New StreamReader(resStream, Encoding.GetEncoding("gb2312"))
             Dim sRet As String = r.ReadToEnd
+            myresponse.Close()
             Return sRet
         Catch ex As Exception
             Return "ERROR"
