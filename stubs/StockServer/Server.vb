@@ -1,16 +1,21 @@
-' A stand-in for the quote server, not that server: an HTTP proxy on this machine that answers the
-' quote and top-list addresses of src/mdlConstant.vb from quotes.txt beside it. Point http_proxy (or
-' WebRequest.DefaultWebProxy) at it. Usage: StockServer.exe [port], port 8090 by default.
+' A stand-in for the quote server and the StockInfo web service, not either of them: an HTTP proxy on
+' this machine that answers the quote and top-list addresses of src/mdlConstant.vb, and SOAP posts to
+' the service, from quotes.txt beside it. Point http_proxy (or WebRequest.DefaultWebProxy) at it.
+' Usage: StockServer.exe [port], port 8090 by default.
 Imports System.Globalization
 Imports System.IO
 Imports System.Net
 Imports System.Text
 Imports System.Threading
+Imports System.Xml
 
 Public Module Server
    ' Each code's feed payloads (the text between the quotes), oldest first; the last is its current quote.
    Private days As New Dictionary(Of String, List(Of String))
    Private codes As New List(Of String)
+   Private Const Service As String = "http://tempuri.org/StockWS/StockInfo"
+   Private Const Soap As String = "http://schemas.xmlsoap.org/soap/envelope/"
+   Private Const Xsi As String = "http://www.w3.org/2001/XMLSchema-instance"
 
    Public Sub Main(ByVal args() As String)
       Dim port As Integer = If(args.Length > 0, Integer.Parse(args(0)), 8090)
@@ -47,6 +52,11 @@ Public Module Server
    Private Sub Answer(ByVal context As HttpListenerContext)
       Dim response As HttpListenerResponse = context.Response
       Try
+         Dim action As String = context.Request.Headers("SOAPAction")
+         If context.Request.HttpMethod = "POST" AndAlso action IsNot Nothing Then
+            AnswerSoap(context.Request, response, action.Trim(""""c).Substring(action.Trim(""""c).LastIndexOf("/") + 1))
+            Return
+         End If
          Dim target As String = Uri.UnescapeDataString(context.Request.Url.AbsolutePath)
          Dim arg As String = target.Substring(target.LastIndexOf("list=") + 5)
          Dim text As String = Nothing
@@ -126,6 +136,99 @@ Public Module Server
                   code, f(0), (value * 100).ToString("0.00", CultureInfo.InvariantCulture), f(3))))
       Next
       Return "var top=[" & String.Join(",", rows.OrderByDescending(Function(r) r.Key).Select(Function(r) r.Value)) & "]"
+   End Function
+
+   ''' <summary>
+   ''' Answers one operation of the service: SOAP 1.1, document/literal wrapped, each argument the
+   ''' request's child element of its name, the result OPERATIONResult in OPERATIONResponse.
+   ''' </summary>
+   Private Sub AnswerSoap(ByVal request As HttpListenerRequest, ByVal response As HttpListenerResponse, ByVal operation As String)
+      Dim message As New XmlDocument()
+      message.Load(request.InputStream)
+      Dim args As New Dictionary(Of String, String)
+      For Each node As XmlNode In message.GetElementsByTagName(operation, Service)(0).ChildNodes
+         args(node.LocalName) = node.InnerText
+      Next
+      Dim body As New MemoryStream()
+      Using w As XmlWriter = XmlWriter.Create(body, New XmlWriterSettings With {.Encoding = New UTF8Encoding(False)})
+         w.WriteStartElement("soap", "Envelope", Soap)
+         w.WriteAttributeString("xmlns", "xsi", Nothing, Xsi)
+         w.WriteStartElement("soap", "Body", Soap)
+         w.WriteStartElement(operation & "Response", Service)
+         Select Case operation
+            Case "GetStockData"
+               w.WriteElementString("GetStockDataResult", Service, QuoteText(args("codes")))
+            Case "getStock"
+               WriteEntries(w, "getStockResult", "Stock", 34, args("strHtml"))
+            Case "getStockJobber"
+               WriteEntries(w, "getStockJobberResult", "StockJobber", 33, args("strHtml"))
+            Case "GetRegInfo", "BriratiaZensaZo"
+               ' Registration checks: the stand-in refuses every one.
+               w.WriteElementString(operation & "Result", Service, "false")
+            Case "SetLog"
+               Console.WriteLine("SetLog " & String.Join(" ", args("codes"), args("user"), args("machine"), args("sn")))
+            Case Else
+               response.StatusCode = 404
+               Return
+         End Select
+         w.WriteEndDocument()
+      End Using
+      response.ContentType = "text/xml; charset=utf-8"
+      response.ContentLength64 = body.Length
+      body.WriteTo(response.OutputStream)
+   End Sub
+
+   ''' <summary>
+   ''' The entries of feed text as elements named after the service's properties; an entry with another
+   ''' count of fields (the code and the payload) is nil.
+   ''' </summary>
+   Private Sub WriteEntries(ByVal w As XmlWriter, ByVal name As String, ByVal entry As String, ByVal fields As Integer, ByVal html As String)
+      w.WriteStartElement(name, Service)
+      Dim pieces() As String = html.Split(";"c)
+      For i As Integer = 0 To pieces.Length - 2
+         Dim parts() As String = pieces(i).Split(""""c)
+         Dim f() As String = If(parts.Length < 2, {}, (Right(parts(0).Replace("=", ""), 8) & "," & parts(1)).Split(","c))
+         w.WriteStartElement(entry, Service)
+         If f.Length <> fields Then
+            w.WriteAttributeString("nil", Xsi, "true")
+         Else
+            Dim values As New List(Of KeyValuePair(Of String, String)) From {
+               Pair("strCode", f(0)), Pair("strName", f(1)), Pair("strDate", f(31)), Pair("strTime", f(32)),
+               Pair("strPrice", f(4)), Pair("strStatus", Direction(f(4), f(3))), Pair("strScale", Change(f(4), f(3))),
+               Pair("strCjl", f(9)), Pair("strCje", f(10)), Pair("strLow", f(6)), Pair("strHigh", f(5)),
+               Pair("strToday", f(2)), Pair("strYestoday", f(3)), Pair("strBuy", f(7)), Pair("strSell", f(8))}
+            ' Five levels a side, each its hands at an odd place and its price at the next.
+            For Each side As String In {"Buy", "Sell"}
+               For level As Integer = 1 To 5
+                  Dim at As Integer = If(side = "Buy", 10, 20) + 2 * level
+                  values.Add(Pair("str" & side & "Price" & level, f(at)))
+                  values.Add(Pair("str" & side & "Hand" & level, f(at - 1)))
+               Next
+            Next
+            For Each value As KeyValuePair(Of String, String) In values
+               w.WriteElementString(value.Key, Service, value.Value)
+            Next
+         End If
+         w.WriteEndElement()
+      Next
+      w.WriteEndElement()
+   End Sub
+
+   Private Function Pair(ByVal key As String, ByVal value As String) As KeyValuePair(Of String, String)
+      Return New KeyValuePair(Of String, String)(key, value)
+   End Function
+
+   ''' <summary>"↑" or "↓" against the previous close; "--" when unchanged or not traded (price 0).</summary>
+   Private Function Direction(ByVal price As String, ByVal previous As String) As String
+      If price = previous OrElse Num(price) = 0 Then Return "--"
+      Return If(Num(price) > Num(previous), "↑", "↓")
+   End Function
+
+   ''' <summary>The change against the previous close as a percentage; "停盘" when not traded (price 0).</summary>
+   Private Function Change(ByVal price As String, ByVal previous As String) As String
+      If price = previous Then Return "0.00%"
+      If Num(price) = 0 Then Return "停盘"
+      Return ((Num(price) - Num(previous)) / Num(previous)).ToString("0.00%", CultureInfo.InvariantCulture)
    End Function
 
    Private Function Num(ByVal text As String) As Double
