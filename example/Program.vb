@@ -14,22 +14,26 @@ Module Program
       Dim joined As String = String.Join(",", codes)
 
       Console.WriteLine("GetStock " & joined)
-      For Each s As Stock In zz.GetStock(joined)
+      For Each s As Stock In If(zz.GetStock(joined), {Nothing})
          Print(s)
       Next
       For Each code As String In codes
          Console.Write("New Stock " & code & ": ")
          Print(New Stock(code))
          Console.Write("New StockJobber " & code & ": ")
-         Print(New StockJobber(code, "user", "machine", "sn"))
+         Try
+            Print(New StockJobber(code, "user", "machine", "sn"))
+         Catch ex As Exception
+            Console.WriteLine(ex.GetType().Name)
+         End Try
       Next
       Console.WriteLine("GetStockJobber " & joined)
-      For Each j As StockJobber In zz.GetStockJobber(joined)
+      For Each j As StockJobber In If(zz.GetStockJobber(joined), {Nothing})
          Print(j)
       Next
       For Each topType As String In {"amp", "amount", "range5d", "turn"}
          Console.WriteLine("GetStockTop " & topType)
-         For Each s As Stock In zz.GetStockTop(topType)
+         For Each s As Stock In If(zz.GetStockTop(topType), {Nothing})
             Print(s)
          Next
       Next
@@ -38,14 +42,15 @@ Module Program
       Dim text As String = service.GetStockData(joined, "user", "machine", "sn")
       Console.Write("StockInfo.GetStockData " & joined & ":" & vbLf & text)
       Console.WriteLine("StockInfo.getStock")
-      For Each s As StockWS.Stock In service.getStock(text, "user", "machine", "sn")
+      For Each s As StockWS.Stock In If(service.getStock(text, "user", "machine", "sn"), {Nothing})
          Console.WriteLine(If(s Is Nothing, "  (Nothing)", String.Join(" ", "", s.strCode, s.strName, s.strPrice, s.strStatus, s.strScale, s.strDate, s.strTime)))
       Next
       Console.WriteLine("StockInfo.getStockJobber")
-      For Each j As StockWS.StockJobber In service.getStockJobber(text)
+      For Each j As StockWS.StockJobber In If(service.getStockJobber(text), {Nothing})
          Console.WriteLine(If(j Is Nothing, "  (Nothing)", String.Join(" ", "", j.strCode, j.strName, j.strPrice, j.strStatus, j.strScale, j.strDate, j.strTime)))
       Next
       Console.WriteLine("StockInfo.GetRegInfo: " & service.GetRegInfo("user", "machine", "sn"))
+      Console.WriteLine("StockInfo.BriratiaZensaZo: " & service.BriratiaZensaZo("one", "two", "three", "four"))
       Console.WriteLine("StockInfo.SetLog: " & If(service.SetLog(joined, "user", "machine", "sn"), "(Nothing)"))
    End Sub
 
