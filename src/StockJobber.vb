@@ -97,17 +97,17 @@ Public Class StockJobber
 
    ''' <summary>
    ''' Fetches the quote for code through GetStockJobber and copies the single result field by
-   ''' field. Unlike Stock, this constructor has no Try. Any exception from creating ZensaZoStock,
-   ''' from the lookup or from the copy reaches the caller, and no object is produced.
+   ''' field. When the lookup gives no single quote, every field is left blank. Unlike Stock, this
+   ''' constructor has no Try. Any exception from creating ZensaZoStock, from the lookup or from the
+   ''' copy reaches the caller, and no object is produced.
    ''' </summary>
    Public Sub New(ByVal code As String, ByVal user As String, ByVal machine As String, ByVal sn As String)
       Dim as_stock As New ZensaZoStock
       Dim stock As StockJobber()
       stock = as_stock.GetStockJobber(code)
-      ' And evaluates both sides. A Nothing array throws on Length, and an empty array throws on
-      ' stock(0). Neither is caught here. Several entries are not narrowed to the first; they take
-      ' the Else branch.
-      If stock.Length = 1 And Not (stock(0) Is Nothing) Then
+      ' A Nothing or empty array takes the Else branch. Several entries are not narrowed to the
+      ' first; they take the Else branch too.
+      If Not (stock Is Nothing) AndAlso stock.Length = 1 AndAlso Not (stock(0) Is Nothing) Then
          ' Only the field values are taken over; the returned array is not kept.
          SetCode(stock(0).GetCode)
          SetName(stock(0).GetName)
@@ -145,8 +145,7 @@ Public Class StockJobber
          SetSellPrice5(stock(0).GetSellPrice5)
          SetSellHand5(stock(0).GetSellHand5)
       Else
-         ' Reached only with several entries, or with one entry that is Nothing. An empty result
-         ' never gets this far.
+         ' Reached with no entries, several entries, or one entry that is Nothing.
          SetCode("")
          SetName("")
          SetDate("")

@@ -122,8 +122,9 @@ Public Class ZensaZoStock
         For i As Integer = 0 To info.Length - 1
             If info(i).Equals("ERROR") Then lstStockJobber(i) = Nothing
             Dim tmp As Array = info(i).split(",")
-            ' Only entries with exactly 33 fields are filled. Any other entry stays Nothing.
-            If (tmp Is Nothing = False) And tmp.Length = 33 Then
+            ' Only entries with exactly 34 fields (the code plus 33 payload fields) are filled.
+            ' Any other entry stays Nothing.
+            If (tmp Is Nothing = False) And tmp.Length = 34 Then
                 lstStockJobber(i) = New StockJobber()
                 lstStockJobber(i).SetCode(tmp(0))
                 lstStockJobber(i).SetName(tmp(1))
@@ -176,14 +177,15 @@ Public Class ZensaZoStock
         ' The response ends with ";", so the piece after the last ";" is dropped. A response with
         ' no ";" at all, including "ERROR", gives an empty array, and callers then return Nothing.
         Dim arrCodes(strCodes.Length - 2) As String
-        Try
-            ' If one entry fails to parse, the loop stops and the entries after it stay Nothing.
-            For i As Integer = 0 To strCodes.Length - 2
+        ' An entry that fails to parse becomes "ERROR", and the entries after it are still read.
+        For i As Integer = 0 To strCodes.Length - 2
+            Try
                 Dim strCode As String = HtmlToInfo(strCodes(i))
                 arrCodes(i) = strCode
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+                arrCodes(i) = "ERROR"
+            End Try
+        Next
         Return arrCodes
     End Function
 

@@ -161,7 +161,7 @@ Public Module Server
             Case "getStock"
                WriteEntries(w, "getStockResult", "Stock", 34, args("strHtml"))
             Case "getStockJobber"
-               WriteEntries(w, "getStockJobberResult", "StockJobber", 33, args("strHtml"))
+               WriteEntries(w, "getStockJobberResult", "StockJobber", 34, args("strHtml"))
             Case "GetRegInfo", "BriratiaZensaZo"
                ' Registration checks: the stand-in refuses every one.
                w.WriteElementString(operation & "Result", Service, "false")

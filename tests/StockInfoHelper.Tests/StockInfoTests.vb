@@ -19,19 +19,19 @@ Public Class StockInfoTests
    End Sub
 
    <Fact>
-   Public Sub GetStockParsesEntriesWithStatus()
+   Public Sub GetStockParsesEachQuoteEntry()
       Dim text As String = service.GetStockData("sh600000,sz000002,sh600036", "user", "machine", "sn")
       Dim stocks() As StockWS.Stock = service.getStock(text, "user", "machine", "sn")
       Assert.Equal(3, stocks.Length)
       Assert.Equal({"sh600000", "浦发银行", "10.50", "↑", "5.00%", "381000000", "10.46", "650"},
                    {stocks(0).strCode, stocks(0).strName, stocks(0).strPrice, stocks(0).strStatus, stocks(0).strScale, stocks(0).strCje, stocks(0).strBuyPrice5, stocks(0).strSellHand5})
       Assert.Equal({"--", "停盘"}, {stocks(1).strStatus, stocks(1).strScale})
-      Assert.Null(stocks(2))
+      Assert.Equal("sh600036", stocks(2).strCode)
    End Sub
 
    <Fact>
-   Public Sub GetStockJobberParsesEntriesWithoutStatus()
-      Dim text As String = service.GetStockData("sh600036,sh601398", "user", "machine", "sn")
+   Public Sub GetStockJobberParsesEachQuoteEntry()
+      Dim text As String = service.GetStockData("sh600036,sh999999", "user", "machine", "sn")
       Dim jobbers() As StockWS.StockJobber = service.getStockJobber(text)
       Assert.Equal({"sh600036", "招商银行", "35.70", "↑", "2.00%", "420", "35.70"},
                    {jobbers(0).strCode, jobbers(0).strName, jobbers(0).strPrice, jobbers(0).strStatus, jobbers(0).strScale, jobbers(0).strBuyHand1, jobbers(0).strBuyPrice1})

@@ -26,8 +26,9 @@ Public Class StockTests
    End Sub
 
    <Fact>
-   Public Sub NewStockJobberWithEmptyCodeThrows()
-      Assert.Throws(Of NullReferenceException)(Function() New StockJobber("", "user", "machine", "sn"))
+   Public Sub NewStockJobberWithoutQuoteStaysBlank()
+      Dim j As New StockJobber("", "user", "machine", "sn")
+      Assert.Equal({"", "", ""}, {j.GetCode, j.GetPrice, j.GetSellHand5})
    End Sub
 
 End Class

@@ -43,11 +43,12 @@ Public Class ZensaZoStockTests
    End Sub
 
    <Fact>
-   Public Sub GetStockJobberTakesOnlyEntriesWithoutStatus()
-      Dim jobbers() As StockJobber = zz.GetStockJobber("sh600036,sh600000")
+   Public Sub GetStockJobberFillsEachQuoteEntry()
+      Dim jobbers() As StockJobber = zz.GetStockJobber("sh600036,sh600000,sh999999")
       Assert.Equal({"sh600036", "招商银行", "35.70", "↑", "2.00%"}, {jobbers(0).GetCode, jobbers(0).GetName, jobbers(0).GetPrice, jobbers(0).GetStatus, jobbers(0).GetScale})
       Assert.Equal({"35.70", "420", "140", "2026-12-15"}, {jobbers(0).GetBuyPrice1, jobbers(0).GetBuyHand1, jobbers(0).GetSellHand5, jobbers(0).GetDate})
-      Assert.Null(jobbers(1))
+      Assert.Equal("sh600000", jobbers(1).GetCode)
+      Assert.Null(jobbers(2))
    End Sub
 
    <Fact>
