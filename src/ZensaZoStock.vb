@@ -180,8 +180,7 @@ Public Class ZensaZoStock
         ' An entry that fails to parse becomes "ERROR", and the entries after it are still read.
         For i As Integer = 0 To strCodes.Length - 2
             Try
-                Dim strCode As String = HtmlToInfo(strCodes(i))
-                arrCodes(i) = strCode
+                arrCodes(i) = HtmlToInfo(strCodes(i))
             Catch ex As Exception
                 arrCodes(i) = "ERROR"
             End Try
@@ -212,8 +211,7 @@ Public Class ZensaZoStock
         ' The text before the first quote, with "=" removed, is cut to its last 8 characters, e.g.
         ' "xsh600000=" gives "sh600000". That code is joined in front of the quoted payload, so
         ' every payload field moves up one index.
-        Dim info As String = Right(Replace(tmp(0), "=", ""), 8) & "," & tmp(1)
-        Return info
+        Return Right(Replace(tmp(0), "=", ""), 8) & "," & tmp(1)
     End Function
 
     Private Function GetStatus(ByVal price As String, ByVal yestoday As String) As String
@@ -228,7 +226,6 @@ Public Class ZensaZoStock
     End Function
 
     Private Function GetScale(ByVal price As String, ByVal yestoday As String) As String
-        Dim scale As Double
         ' Equal strings are treated as no change, without parsing. A zero price is shown as
         ' suspended.
         If price = yestoday Then Return "0.00%"
@@ -237,8 +234,7 @@ Public Class ZensaZoStock
         Dim yestoday_d As Double = Double.Parse(yestoday)
         ' Change is measured against yesterday's close. For example, price 10.50 against 10.00
         ' gives 0.05, shown as "5.00%".
-        scale = (price_d - yestoday_d) / yestoday_d
-        Return scale.ToString("0.00%")
+        Return ((price_d - yestoday_d) / yestoday_d).ToString("0.00%")
     End Function
 
 #End Region
